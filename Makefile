@@ -12,7 +12,7 @@ stubs/lib%.so: stubs/%.c
 
 test: $(STUBS)
 	dotnet build tests/4Ports.Tests.vbproj
-	xvfb-run -a mono $(NUGET_PACKAGES)/nunit.consolerunner/3.22.0/tools/nunit3-console.exe tests/bin/Debug/net48/4Ports.Tests.dll --inprocess
+	xvfb-run -a -s -noreset mono $(NUGET_PACKAGES)/nunit.consolerunner/3.22.0/tools/nunit3-console.exe tests/bin/Debug/net48/4Ports.Tests.dll --inprocess
 
 run: build
 	mono src/bin/Debug/net48/4Ports.exe
