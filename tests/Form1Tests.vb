@@ -28,6 +28,10 @@ Public Class Form1Tests
         Return CInt(Val(Find(Of TextBox)("textBox_C" & port).Text))
     End Function
 
+    Private Function Counts() As Integer()
+        Return Enumerable.Range(0, 4).Select(AddressOf Count).ToArray()
+    End Function
+
     Private Function Box(ByVal port As Integer) As PictureBox
         Return Find(Of PictureBox)("pictureBox" & (port + 1))
     End Function
@@ -46,7 +50,7 @@ Public Class Form1Tests
     End Function
 
     Private Function AllCountPast(ByVal frames As Integer) As Boolean
-        Return WaitFor(Function() Enumerable.Range(0, 4).All(Function(p) Count(p) > frames))
+        Return WaitFor(Function() Counts().All(Function(c) c > frames))
     End Function
 
     Private Function AllShow(ByVal width As Integer, ByVal height As Integer) As Boolean
@@ -80,11 +84,11 @@ Public Class Form1Tests
         OpenWindow()
         Press("button_start")
         Assert.IsTrue(AllCountPast(20))
-        Dim before = Enumerable.Range(0, 4).Select(AddressOf Count).Min()
+        Dim before = Counts().Min()
         Find(Of ComboBox)("comboBox_format").SelectedIndex = 1
         Press("button_start")
         Assert.IsTrue(AllShow(384, 288))
-        Assert.Less(Enumerable.Range(0, 4).Select(AddressOf Count).Max(), before)
+        Assert.Less(Counts().Max(), before)
     End Sub
 
     <Test>
@@ -94,9 +98,9 @@ Public Class Form1Tests
         Assert.IsTrue(AllCountPast(1))
         Press("button_stop")
         WaitFor(Function() False, 0.3)
-        Dim held = Enumerable.Range(0, 4).Select(AddressOf Count).ToArray()
+        Dim held = Counts()
         WaitFor(Function() False, 0.5)
-        CollectionAssert.AreEqual(held, Enumerable.Range(0, 4).Select(AddressOf Count).ToArray())
+        CollectionAssert.AreEqual(held, Counts())
     End Sub
 
     <Test>
