@@ -4,6 +4,7 @@
  * buffer with a moving test picture and hands it to the port's callback. Each function answers
  * 0 for success. */
 #include <pthread.h>
+#include <stdint.h>
 #include <stdlib.h>
 #include <string.h>
 #include <time.h>
@@ -18,10 +19,10 @@ typedef void (*callback_t)(void *buffer, short port);
 
 static struct port {
     int open, bytes_pixel, video_format, channel, frames, config[CONFIG_ITEMS];
-    volatile int running;
+    /* Bumped by each start and stop: a capture thread goes on while it holds the number it was
+     * started with. */
+    volatile unsigned run;
     callback_t volatile callback;
-    pthread_t thread;
-    int has_thread;
     /* Kept for the life of the process, because the program's Bitmap still points into it. */
     unsigned char buffer[384 * 288 * MAX_BYTES_PIXEL];
 } ports[PORTS];
@@ -51,12 +52,14 @@ static void draw(struct port *p, int no, int frame)
 
 static void *capture(void *arg)
 {
-    struct port *p = arg;
-    short no = p - ports;
+    /* arg carries the run number and the port */
+    short no = (uintptr_t)arg % PORTS;
+    unsigned run = (uintptr_t)arg / PORTS;
+    struct port *p = &ports[no];
     long period = 1000000000L / (p->video_format == PAL ? 25 : 30);
     struct timespec next;
     clock_gettime(CLOCK_MONOTONIC, &next);
-    for (int frame = 0; p->running && (p->frames < 0 || frame < p->frames); frame++) {
+    for (int frame = 0; p->run == run && (p->frames < 0 || frame < p->frames); frame++) {
         draw(p, no, frame);
         callback_t callback = p->callback;
         if (callback)
@@ -76,10 +79,8 @@ int AngeloRTV_Capture_Stop(short port)
     struct port *p = opened(port);
     if (!p)
         return 1;
-    p->running = 0;
-    if (p->has_thread)
-        pthread_join(p->thread, NULL);
-    p->has_thread = 0;
+    /* The thread is not waited for: it may be in a callback that waits on the caller's thread. */
+    p->run++;
     return 0;
 }
 
@@ -161,11 +162,11 @@ int AngeloRTV_Capture_Start(short port, int frames)
     struct port *p = opened(port);
     if (!p || AngeloRTV_Capture_Stop(port))
         return 1;
+    pthread_t thread;
     p->frames = frames;
-    p->running = 1;
-    if (pthread_create(&p->thread, NULL, capture, p))
+    if (pthread_create(&thread, NULL, capture, (void *)((uintptr_t)++p->run * PORTS + port)))
         return 1;
-    p->has_thread = 1;
+    pthread_detach(thread);
     return 0;
 }
 
