@@ -50,10 +50,14 @@ Partial Public Class Form1
     Protected Overrides Sub DefWndProc(ByRef m As Message)
         Select Case m.Msg
             Case Form1.WM_Bmp
+                Dim Old_Image As Image = pbox(CInt(m.WParam)).Image
                 tbox(CInt(m.WParam)).Text = Int_Count(CInt(m.WParam)).ToString()
                 pbox(CInt(m.WParam)).Image = bmp(CInt(m.WParam))
                 pbox(CInt(m.WParam)).Width = bmp(CInt(m.WParam)).Width
                 pbox(CInt(m.WParam)).Height = bmp(CInt(m.WParam)).Height
+                ' Release the frame that this one replaces; a callback still in flight from before a
+                ' restart can bring the frame already shown once more, and that one stays
+                If Old_Image IsNot Nothing AndAlso Old_Image IsNot bmp(CInt(m.WParam)) Then Old_Image.Dispose()
             Case Else
                 MyBase.DefWndProc(m)
         End Select

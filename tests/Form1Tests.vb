@@ -77,6 +77,9 @@ Public Class Form1Tests
         Press("button_start")
         Assert.IsTrue(AllCountPast(1))
         Assert.IsTrue(AllShow(320, 240))
+        Dim shown = Box(0).Image
+        Assert.IsTrue(WaitFor(Function() Box(0).Image IsNot shown))
+        Assert.Throws(Of ArgumentException)(Function() shown.Width, "the frame replaced is disposed")
     End Sub
 
     <Test>
