@@ -76,7 +76,7 @@ Partial Public Class Form1
         bmp(PortNo) = New Bitmap(m_width(PortNo), m_height(PortNo), m_width(PortNo) * Byte_Pixel, Imaging.PixelFormat.Format24bppRgb, BufferAddress)
         ' SendMessage waits until the UI thread has handled WM_Bmp, so this port's bitmap is shown
         ' before the next callback can replace it.
-        SendMessage(m_handle, WM_Bmp, CType(PortNo, IntPtr), CType(0, IntPtr))
+        SendMessage(m_handle, WM_Bmp, CType(PortNo, IntPtr), IntPtr.Zero)
     End Sub
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
